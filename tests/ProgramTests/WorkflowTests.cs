@@ -1,6 +1,9 @@
 using System;
 using System.Activities;
 using System.IO;
+using System.Linq;
+using DocumentFormat.OpenXml.Packaging;
+using DocumentFormat.OpenXml.Wordprocessing;
 using UiPath;
 using Xunit;
 
@@ -46,6 +49,25 @@ namespace ProgramTests
             StringWriter output = new StringWriter { NewLine = "\n" };
             Assert.Throws<DivideByZeroException>(() => Run("IfActivity.xaml", "10\n0\n", output));
             Assert.Equal(Dialogs, output.ToString());
+        }
+
+        [Fact]
+        public void WhileActivityAppendsALineForEachCountFrom11To100()
+        {
+            string folder = Directory.CreateTempSubdirectory().FullName;
+            string current = Directory.GetCurrentDirectory();
+            try
+            {
+                Directory.SetCurrentDirectory(folder);
+                Run("WhileActivity.xaml", "");
+            }
+            finally
+            {
+                Directory.SetCurrentDirectory(current);
+            }
+            using WordprocessingDocument document = WordprocessingDocument.Open(Path.Combine(folder, "Word.docx"), false);
+            string[] paragraphs = document.MainDocumentPart.Document.Body.Elements<Paragraph>().Select(paragraph => paragraph.InnerText).ToArray();
+            Assert.Equal(Enumerable.Range(11, 90).Select(n => "The counter is now " + n + "."), paragraphs);
         }
 
         [Fact]

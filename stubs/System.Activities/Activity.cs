@@ -105,9 +105,7 @@ namespace System.Activities
     {
         public string Name { get; set; }
 
-        public Type Type => ReferenceType;
-
-        protected abstract Type ReferenceType { get; }
+        public abstract Type Type { get; }
     }
 
     public enum VariableModifiers
@@ -127,7 +125,7 @@ namespace System.Activities
     {
         public Activity<T> Default { get; set; }
 
-        protected override Type ReferenceType => typeof(T);
+        public override Type Type => typeof(T);
 
         internal override Location CreateLocation(ActivityContext scope)
         {
@@ -166,8 +164,6 @@ namespace System.Activities
     public abstract class Argument
     {
         public int EvaluationOrder { get; set; }
-
-        public abstract Type ArgumentType { get; }
     }
 
     public abstract class InArgument : Argument
@@ -188,8 +184,6 @@ namespace System.Activities
 
         public Activity<T> Expression { get; set; }
 
-        public override Type ArgumentType => typeof(T);
-
         public T Get(ActivityContext context) => Expression == null ? default(T) : Expression.Evaluate(context);
 
         internal override object GetValue(ActivityContext context) => Get(context);
@@ -197,6 +191,8 @@ namespace System.Activities
 
     public abstract class OutArgument : Argument
     {
+        public abstract Type ArgumentType { get; }
+
         public abstract void Set(ActivityContext context, object value);
     }
 

@@ -9,43 +9,36 @@ Public Class IfActivityExpressionsTests
         Return New List(Of LocationReference) From {New Variable(Of Integer) With {.Name = "FirstNumber"}, New Variable(Of Integer) With {.Name = "SecondNumber"}}
     End Function
 
-    Private Function IdOf(type As Type, text As String, isReference As Boolean, locations As IList(Of LocationReference)) As Integer
-        Dim id As Integer = 99
-        Dim matched As Boolean = root.CanExecuteExpression(type, text, isReference, locations, id)
-        Assert.Equal(matched, id <> -1)
-        Return id
-    End Function
-
     <Fact>
     Public Sub CanExecuteExpressionMatchesTextTypeReferenceAndVariables()
-        Assert.Equal(0, IdOf(GetType(Integer), "FirstNumber", True, Numbers()))
-        Assert.Equal(1, IdOf(GetType(Integer), "SecondNumber", True, Numbers()))
-        Assert.Equal(2, IdOf(GetType(Boolean), "FirstNumber mod SecondNumber = 0", False, Numbers()))
-        Assert.Equal(3, IdOf(GetType(String), Divisible, False, Numbers()))
-        Assert.Equal(4, IdOf(GetType(String), NotDivisible, False, Numbers()))
+        Assert.Equal(0, IdOf(root, GetType(Integer), "FirstNumber", True, Numbers()))
+        Assert.Equal(1, IdOf(root, GetType(Integer), "SecondNumber", True, Numbers()))
+        Assert.Equal(2, IdOf(root, GetType(Boolean), "FirstNumber mod SecondNumber = 0", False, Numbers()))
+        Assert.Equal(3, IdOf(root, GetType(String), Divisible, False, Numbers()))
+        Assert.Equal(4, IdOf(root, GetType(String), NotDivisible, False, Numbers()))
         ' The variables are the last ones in scope, after those of outer scopes.
         Dim nested As List(Of LocationReference) = Numbers()
         nested.Insert(0, New Variable(Of String) With {.Name = "Outer"})
-        Assert.Equal(2, IdOf(GetType(Boolean), "FirstNumber mod SecondNumber = 0", False, nested))
+        Assert.Equal(2, IdOf(root, GetType(Boolean), "FirstNumber mod SecondNumber = 0", False, nested))
 
-        Assert.Equal(-1, IdOf(GetType(Boolean), "FirstNumber Mod SecondNumber = 0", False, Numbers()))
-        Assert.Equal(-1, IdOf(GetType(Long), "FirstNumber", True, Numbers()))
-        Assert.Equal(-1, IdOf(GetType(Integer), "FirstNumber", False, Numbers()))
-        Assert.Equal(-1, IdOf(GetType(Boolean), "FirstNumber mod SecondNumber = 0", True, Numbers()))
+        Assert.Equal(-1, IdOf(root, GetType(Boolean), "FirstNumber Mod SecondNumber = 0", False, Numbers()))
+        Assert.Equal(-1, IdOf(root, GetType(Long), "FirstNumber", True, Numbers()))
+        Assert.Equal(-1, IdOf(root, GetType(Integer), "FirstNumber", False, Numbers()))
+        Assert.Equal(-1, IdOf(root, GetType(Boolean), "FirstNumber mod SecondNumber = 0", True, Numbers()))
         Dim renamed As List(Of LocationReference) = Numbers()
         renamed(0) = New Variable(Of Integer) With {.Name = "firstNumber"}
-        Assert.Equal(-1, IdOf(GetType(String), Divisible, False, renamed))
+        Assert.Equal(-1, IdOf(root, GetType(String), Divisible, False, renamed))
         Dim retyped As List(Of LocationReference) = Numbers()
         retyped(1) = New Variable(Of Long) With {.Name = "SecondNumber"}
-        Assert.Equal(-1, IdOf(GetType(Integer), "SecondNumber", True, retyped))
-        Assert.Equal(-1, IdOf(GetType(Integer), "FirstNumber", True, New List(Of LocationReference) From {New Variable(Of Integer) With {.Name = "SecondNumber"}}))
+        Assert.Equal(-1, IdOf(root, GetType(Integer), "SecondNumber", True, retyped))
+        Assert.Equal(-1, IdOf(root, GetType(Integer), "FirstNumber", True, New List(Of LocationReference) From {New Variable(Of Integer) With {.Name = "SecondNumber"}}))
     End Sub
 
     <Fact>
     Public Sub InvokeExpressionOverLocationsComputesAndWritesThrough()
         ' As the engine does, each text is matched before it is invoked.
-        Assert.Equal(0, IdOf(GetType(Integer), "FirstNumber", True, Numbers()))
-        Assert.Equal(3, IdOf(GetType(String), Divisible, False, Numbers()))
+        Assert.Equal(0, IdOf(root, GetType(Integer), "FirstNumber", True, Numbers()))
+        Assert.Equal(3, IdOf(root, GetType(String), Divisible, False, Numbers()))
         Dim first As New Location(Of Integer) With {.Value = 12}
         Dim second As New Location(Of Integer) With {.Value = 5}
         Dim locations As New List(Of Location) From {first, second}
@@ -68,11 +61,11 @@ Public Class IfActivityExpressionsTests
 
     <Fact>
     Public Sub GetExpressionTreeForExpressionGivesTheTreeOfEachId()
-        Assert.Equal("() => ctx.FirstNumber", TreeText.Of(root.GetExpressionTreeForExpression(0, Numbers()), GetType(Integer)))
-        Assert.Equal("() => ctx.SecondNumber", TreeText.Of(root.GetExpressionTreeForExpression(1, Numbers()), GetType(Integer)))
-        Assert.Equal("() => ((ctx.FirstNumber % ctx.SecondNumber) == 0)", TreeText.Of(root.GetExpressionTreeForExpression(2, Numbers()), GetType(Boolean)))
-        Assert.Equal("() => Concat(ctx.FirstNumber.ToString(), "" is divisible by "", ctx.SecondNumber.ToString(), ""."")", TreeText.Of(root.GetExpressionTreeForExpression(3, Numbers()), GetType(String)))
-        Assert.Equal("() => Concat(ctx.FirstNumber.ToString(), "" is NOT divisible by "", ctx.SecondNumber.ToString(), ""."")", TreeText.Of(root.GetExpressionTreeForExpression(4, Numbers()), GetType(String)))
+        Assert.Equal("() => ctx.FirstNumber", TreeText(root.GetExpressionTreeForExpression(0, Numbers()), GetType(Integer)))
+        Assert.Equal("() => ctx.SecondNumber", TreeText(root.GetExpressionTreeForExpression(1, Numbers()), GetType(Integer)))
+        Assert.Equal("() => ((ctx.FirstNumber % ctx.SecondNumber) == 0)", TreeText(root.GetExpressionTreeForExpression(2, Numbers()), GetType(Boolean)))
+        Assert.Equal("() => Concat(ctx.FirstNumber.ToString(), "" is divisible by "", ctx.SecondNumber.ToString(), ""."")", TreeText(root.GetExpressionTreeForExpression(3, Numbers()), GetType(String)))
+        Assert.Equal("() => Concat(ctx.FirstNumber.ToString(), "" is NOT divisible by "", ctx.SecondNumber.ToString(), ""."")", TreeText(root.GetExpressionTreeForExpression(4, Numbers()), GetType(String)))
         Assert.Null(root.GetExpressionTreeForExpression(5, Numbers()))
     End Sub
 End Class

@@ -10,37 +10,30 @@ Public Class WhileActivityExpressionsTests
         Return New List(Of LocationReference) From {New Variable(Of Integer) With {.Name = "Counter"}}
     End Function
 
-    Private Function IdOf(type As Type, text As String, isReference As Boolean, locations As IList(Of LocationReference)) As Integer
-        Dim id As Integer = 99
-        Dim matched As Boolean = root.CanExecuteExpression(type, text, isReference, locations, id)
-        Assert.Equal(matched, id <> -1)
-        Return id
-    End Function
-
     <Fact>
     Public Sub CanExecuteExpressionMatchesTextTypeReferenceAndVariables()
-        Assert.Equal(0, IdOf(GetType(Boolean), "Counter < 100", False, Counter()))
-        Assert.Equal(1, IdOf(GetType(Integer), "Counter", True, Counter()))
-        Assert.Equal(2, IdOf(GetType(Integer), "Counter + 1", False, Counter()))
-        Assert.Equal(3, IdOf(GetType(String), Line, False, Counter()))
+        Assert.Equal(0, IdOf(root, GetType(Boolean), "Counter < 100", False, Counter()))
+        Assert.Equal(1, IdOf(root, GetType(Integer), "Counter", True, Counter()))
+        Assert.Equal(2, IdOf(root, GetType(Integer), "Counter + 1", False, Counter()))
+        Assert.Equal(3, IdOf(root, GetType(String), Line, False, Counter()))
         Dim nested As List(Of LocationReference) = Counter()
         nested.Insert(0, New Variable(Of String) With {.Name = "Outer"})
-        Assert.Equal(2, IdOf(GetType(Integer), "Counter + 1", False, nested))
+        Assert.Equal(2, IdOf(root, GetType(Integer), "Counter + 1", False, nested))
 
-        Assert.Equal(-1, IdOf(GetType(Integer), "Counter+1", False, Counter()))
-        Assert.Equal(-1, IdOf(GetType(Long), "Counter + 1", False, Counter()))
-        Assert.Equal(-1, IdOf(GetType(Integer), "Counter", False, Counter()))
-        Assert.Equal(-1, IdOf(GetType(Integer), "Counter + 1", True, Counter()))
-        Assert.Equal(-1, IdOf(GetType(Boolean), "Counter < 100", False, New List(Of LocationReference) From {New Variable(Of Integer) With {.Name = "counter"}}))
-        Assert.Equal(-1, IdOf(GetType(Integer), "Counter", True, New List(Of LocationReference) From {New Variable(Of Long) With {.Name = "Counter"}}))
-        Assert.Equal(-1, IdOf(GetType(String), Line, False, New List(Of LocationReference)))
+        Assert.Equal(-1, IdOf(root, GetType(Integer), "Counter+1", False, Counter()))
+        Assert.Equal(-1, IdOf(root, GetType(Long), "Counter + 1", False, Counter()))
+        Assert.Equal(-1, IdOf(root, GetType(Integer), "Counter", False, Counter()))
+        Assert.Equal(-1, IdOf(root, GetType(Integer), "Counter + 1", True, Counter()))
+        Assert.Equal(-1, IdOf(root, GetType(Boolean), "Counter < 100", False, New List(Of LocationReference) From {New Variable(Of Integer) With {.Name = "counter"}}))
+        Assert.Equal(-1, IdOf(root, GetType(Integer), "Counter", True, New List(Of LocationReference) From {New Variable(Of Long) With {.Name = "Counter"}}))
+        Assert.Equal(-1, IdOf(root, GetType(String), Line, False, New List(Of LocationReference)))
     End Sub
 
     <Fact>
     Public Sub InvokeExpressionOverLocationsComputesAndWritesThrough()
         ' As the engine does, each text is matched before it is invoked.
-        Assert.Equal(1, IdOf(GetType(Integer), "Counter", True, Counter()))
-        Assert.Equal(2, IdOf(GetType(Integer), "Counter + 1", False, Counter()))
+        Assert.Equal(1, IdOf(root, GetType(Integer), "Counter", True, Counter()))
+        Assert.Equal(2, IdOf(root, GetType(Integer), "Counter + 1", False, Counter()))
         Dim value As New Location(Of Integer) With {.Value = 99}
         Dim locations As New List(Of Location) From {value}
         Assert.Equal(Of Object)(True, root.InvokeExpression(0, locations))
@@ -58,12 +51,12 @@ Public Class WhileActivityExpressionsTests
 
     <Fact>
     Public Sub GetExpressionTreeForExpressionGivesTheTreeOfEachId()
-        Assert.Equal("() => (ctx.Counter < 100)", TreeText.Of(root.GetExpressionTreeForExpression(0, Counter()), GetType(Boolean)))
-        Assert.Equal("() => ctx.Counter", TreeText.Of(root.GetExpressionTreeForExpression(1, Counter()), GetType(Integer)))
+        Assert.Equal("() => (ctx.Counter < 100)", TreeText(root.GetExpressionTreeForExpression(0, Counter()), GetType(Boolean)))
+        Assert.Equal("() => ctx.Counter", TreeText(root.GetExpressionTreeForExpression(1, Counter()), GetType(Integer)))
         Dim increment As Expression = root.GetExpressionTreeForExpression(2, Counter())
-        Assert.Equal("() => (ctx.Counter + 1)", TreeText.Of(increment, GetType(Integer)))
+        Assert.Equal("() => (ctx.Counter + 1)", TreeText(increment, GetType(Integer)))
         Assert.Equal(ExpressionType.AddChecked, CType(increment, LambdaExpression).Body.NodeType)
-        Assert.Equal("() => Concat(""The counter is now "", ctx.Counter.ToString(), ""."")", TreeText.Of(root.GetExpressionTreeForExpression(3, Counter()), GetType(String)))
+        Assert.Equal("() => Concat(""The counter is now "", ctx.Counter.ToString(), ""."")", TreeText(root.GetExpressionTreeForExpression(3, Counter()), GetType(String)))
         Assert.Null(root.GetExpressionTreeForExpression(4, Counter()))
     End Sub
 End Class

@@ -47,31 +47,30 @@ namespace IfActivity
         {
             // The Name values must match the VisualBasic expression texts below, which bind to
             // variables by name, so renaming one means renaming every text that uses it.
-            System.Activities.Variable<Int32> __variable__FirstNumber = new System.Activities.Variable<Int32> {Name = "FirstNumber",Modifiers = System.Activities.VariableModifiers.None};
-            System.Activities.Variable<Int32> __variable__SecondNumber = new System.Activities.Variable<Int32> {Name = "SecondNumber",Modifiers = System.Activities.VariableModifiers.None};
+            System.Activities.Variable<Int32> firstNumber = new System.Activities.Variable<Int32> {Name = "FirstNumber",Modifiers = System.Activities.VariableModifiers.None};
+            System.Activities.Variable<Int32> secondNumber = new System.Activities.Variable<Int32> {Name = "SecondNumber",Modifiers = System.Activities.VariableModifiers.None};
             // Order matters here: both dialogs must assign their variables before the If reads
             // them, or the condition would see the default of 0.
-            System.Activities.Statements.Sequence __activity_1=new System.Activities.Statements.Sequence
+            return (System.Activities.Activity)this.Init(new System.Activities.Statements.Sequence
             {
-                Variables = {__variable__FirstNumber, __variable__SecondNumber},
+                Variables = {firstNumber, secondNumber},
                 Activities = 
                 {
                     (System.Activities.Activity)this.Init(
-                        new UiPath.Core.Activities.InputDialog{Options = null, DisplayName = "Input dialog", IsPassword = false, Label = new System.Activities.InArgument<System.String>(){Expression = ((System.Activities.Activity<System.String>)(new System.Activities.Expressions.Literal<System.String>{Value = "Please insert a number.", Result = null, DisplayName = "Literal<String>"}))}, Result = new System.Activities.OutArgument<Int32>(){Expression = ((System.Activities.Activity<System.Activities.Location<Int32>>)(new Microsoft.VisualBasic.Activities.VisualBasicReference<Int32>{ExpressionText = "FirstNumber", Result = null, DisplayName = "VisualBasicReference<Int32>"}))}, Title = new System.Activities.InArgument<System.String>(){Expression = ((System.Activities.Activity<System.String>)(new System.Activities.Expressions.Literal<System.String>{Value = "First Number", Result = null, DisplayName = "Literal<String>"}))}, OptionsString = null},
+                        new UiPath.Core.Activities.InputDialog{Options = null, DisplayName = "Input dialog", IsPassword = false, Label = new System.Activities.InArgument<System.String>(){Expression = new System.Activities.Expressions.Literal<System.String>{Value = "Please insert a number.", Result = null, DisplayName = "Literal<String>"}}, Result = new System.Activities.OutArgument<Int32>(){Expression = new Microsoft.VisualBasic.Activities.VisualBasicReference<Int32>{ExpressionText = "FirstNumber", Result = null, DisplayName = "VisualBasicReference<Int32>"}}, Title = new System.Activities.InArgument<System.String>(){Expression = new System.Activities.Expressions.Literal<System.String>{Value = "First Number", Result = null, DisplayName = "Literal<String>"}}, OptionsString = null},
                         "InputDialog_3"),
                     (System.Activities.Activity)this.Init(
-                        new UiPath.Core.Activities.InputDialog{Options = null, DisplayName = "Input dialog", IsPassword = false, Label = new System.Activities.InArgument<System.String>(){Expression = ((System.Activities.Activity<System.String>)(new System.Activities.Expressions.Literal<System.String>{Value = "Please insert a number.", Result = null, DisplayName = "Literal<String>"}))}, Result = new System.Activities.OutArgument<Int32>(){Expression = ((System.Activities.Activity<System.Activities.Location<Int32>>)(new Microsoft.VisualBasic.Activities.VisualBasicReference<Int32>{ExpressionText = "SecondNumber", Result = null, DisplayName = "VisualBasicReference<Int32>"}))}, Title = new System.Activities.InArgument<System.String>(){Expression = ((System.Activities.Activity<System.String>)(new System.Activities.Expressions.Literal<System.String>{Value = "Second Number", Result = null, DisplayName = "Literal<String>"}))}, OptionsString = null},
+                        new UiPath.Core.Activities.InputDialog{Options = null, DisplayName = "Input dialog", IsPassword = false, Label = new System.Activities.InArgument<System.String>(){Expression = new System.Activities.Expressions.Literal<System.String>{Value = "Please insert a number.", Result = null, DisplayName = "Literal<String>"}}, Result = new System.Activities.OutArgument<Int32>(){Expression = new Microsoft.VisualBasic.Activities.VisualBasicReference<Int32>{ExpressionText = "SecondNumber", Result = null, DisplayName = "VisualBasicReference<Int32>"}}, Title = new System.Activities.InArgument<System.String>(){Expression = new System.Activities.Expressions.Literal<System.String>{Value = "Second Number", Result = null, DisplayName = "Literal<String>"}}, OptionsString = null},
                         "InputDialog_4"),
                     (System.Activities.Activity)this.Init(
-                        new System.Activities.Statements.If{Condition = new System.Activities.InArgument<System.Boolean>((System.Activities.Activity<System.Boolean>)new Microsoft.VisualBasic.Activities.VisualBasicValue<System.Boolean>("FirstNumber mod SecondNumber = 0")), Then = (System.Activities.Activity)this.Init(
-                        new System.Activities.Statements.WriteLine{DisplayName = "Write line", Text = new System.Activities.InArgument<System.String>((System.Activities.Activity<System.String>)new Microsoft.VisualBasic.Activities.VisualBasicValue<System.String>("FirstNumber.ToString + \" is divisible by \"+ SecondNumber.ToString + \".\"")), TextWriter = null},
+                        new System.Activities.Statements.If{Condition = new System.Activities.InArgument<System.Boolean>(new Microsoft.VisualBasic.Activities.VisualBasicValue<System.Boolean>("FirstNumber mod SecondNumber = 0")), Then = (System.Activities.Activity)this.Init(
+                        new System.Activities.Statements.WriteLine{DisplayName = "Write line", Text = new System.Activities.InArgument<System.String>(new Microsoft.VisualBasic.Activities.VisualBasicValue<System.String>("FirstNumber.ToString + \" is divisible by \"+ SecondNumber.ToString + \".\"")), TextWriter = null},
                         "WriteLine_4"), Else = (System.Activities.Activity)this.Init(
-                        new System.Activities.Statements.WriteLine{DisplayName = "Write line", Text = new System.Activities.InArgument<System.String>((System.Activities.Activity<System.String>)new Microsoft.VisualBasic.Activities.VisualBasicValue<System.String>("FirstNumber.ToString + \" is NOT divisible by \"+ SecondNumber.ToString + \".\"")), TextWriter = null},
+                        new System.Activities.Statements.WriteLine{DisplayName = "Write line", Text = new System.Activities.InArgument<System.String>(new Microsoft.VisualBasic.Activities.VisualBasicValue<System.String>("FirstNumber.ToString + \" is NOT divisible by \"+ SecondNumber.ToString + \".\"")), TextWriter = null},
                         "WriteLine_3"), DisplayName = "If"},
                         "If_1")},
                 DisplayName = "Main",
-            }
-; return (System.Activities.Activity)this.Init(__activity_1, "Sequence_1");
+            }, "Sequence_1");
         }
         internal Dictionary<Object, String> IdRefDictionary{ get; set;}
         
